@@ -216,7 +216,7 @@ Public Class frmDataManagement
                         ' case-insensitively.
                         If Line(0).ToLower <> "date" Then
                             Try
-                                If Line.Length > 3 Then
+                                If Line.Length > 4 Then
                                     ' The channel key is name_suffix when column 4 is non-empty,
                                     ' otherwise just the name.
                                     Temp = IIf(Line(4) <> "", Line(2) + "_" + Line(4), Line(2))
@@ -255,7 +255,7 @@ Public Class frmDataManagement
                     LastTime = Elements(Loop1)(0)
                 End If
                 Try
-                    If Elements(Loop1).Length > 3 Then
+                    If Elements(Loop1).Length > 4 Then
                         Name = IIf(Elements(Loop1)(4) <> "", Elements(Loop1)(2) & "_" & Elements(Loop1)(4), Elements(Loop1)(2))
                     Else
                         Name = Elements(Loop1)(2)
@@ -292,7 +292,7 @@ Public Class frmDataManagement
                 Try
                     ' Blank-dated rows follow the in-range decision of the last dated row.
                     If Elements(Loop1)(0) = "" And InRange = True Then
-                        If Elements(Loop1).Length > 3 Then
+                        If Elements(Loop1).Length > 4 Then
                             Name = IIf(Elements(Loop1)(4) <> "", Elements(Loop1)(2) & "_" & Elements(Loop1)(4), Elements(Loop1)(2))
                         Else
                             Name = Elements(Loop1)(2)
@@ -308,7 +308,7 @@ Public Class frmDataManagement
                             ' set earlier that same day.
                             If MyDate >= datFrom.Value.ToShortDateString And MyDate <= datTo.Value.ToShortDateString Then
                                 InRange = True
-                                If Elements(Loop1).Length > 3 Then
+                                If Elements(Loop1).Length > 4 Then
                                     Name = IIf(Elements(Loop1)(4) <> "", Elements(Loop1)(2) & "_" & Elements(Loop1)(4), Elements(Loop1)(2))
                                 Else
                                     Name = Elements(Loop1)(2)

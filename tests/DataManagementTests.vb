@@ -74,7 +74,7 @@ Public Class DataManagementTests
         Assert.Equal("Error Message", Convert(input))
         Assert.False(File.Exists(Output))
 
-        Form.datFrom.Value = #12/2/2026#
+        Form.datFrom.Value = #12/2/2026 8:00:00 AM#
         Form.datTo.Value = #12/3/2026 8:00:00 AM#
         Assert.Equal("Message", Click(Form.btnFileConversion))
         Assert.Equal({"Date,Time,Temp,Hum", "2026-12-02,00:00:00,2,20", "2026-12-03,23:59:00,3,"}, File.ReadAllLines(Output))

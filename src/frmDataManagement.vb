@@ -225,6 +225,7 @@ Public Class frmDataManagement
                                 End If
                                 Elements.Add(Line)
                             Catch ex As Exception
+                                Continue While
                             End Try
 
                             If Channels.Contains(Temp) = False Then
@@ -237,6 +238,7 @@ Public Class frmDataManagement
             FileClose(FileNum)
         Catch ex As Exception
             FileClose(FileNum)
+            Throw
         End Try
     End Sub
 

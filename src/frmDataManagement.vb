@@ -302,9 +302,9 @@ Public Class frmDataManagement
                         Values.Add(New String() {LastTime, Name, Elements(Loop1)(1)})
                     Else
                         If LastTime.LastIndexOf(" ") > 0 Then
-                            ' Only the text before the last space is compared, so the time of day
-                            ' is ignored.
-                            MyDate = CDate(LastTime.Substring(0, LastTime.LastIndexOf(" ")))
+                            ' Only the text before the first space is compared, so the time of day
+                            ' (and any AM/PM after it) is ignored.
+                            MyDate = CDate(LastTime.Substring(0, LastTime.IndexOf(" ")))
                             ' Both picker values are cut to their date, so both ends are inclusive
                             ' whole days. A reading late on the To day still matches a To value
                             ' set earlier that same day.

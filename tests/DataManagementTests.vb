@@ -78,6 +78,9 @@ Public Class DataManagementTests
         Form.datTo.Value = #12/3/2026 8:00:00 AM#
         Assert.Equal("Message", Click(Form.btnFileConversion))
         Assert.Equal({"Date,Time,Temp,Hum", "2026-12-02,00:00:00,2,20", "2026-12-03,23:59:00,3,"}, File.ReadAllLines(Output))
+        File.WriteAllLines(input, {"12/3/2026 11:59:00 PM,5,Temp,C,"})
+        Assert.Equal("Message", Click(Form.btnFileConversion))
+        Assert.Equal({"Date,Time,Temp", "12/3/2026,11:59:00 PM,5"}, File.ReadAllLines(Output))
     End Sub
 
     <Fact>

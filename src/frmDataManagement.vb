@@ -301,7 +301,7 @@ Public Class frmDataManagement
                         End If
                         Values.Add(New String() {LastTime, Name, Elements(Loop1)(1)})
                     Else
-                        If LastTime.LastIndexOf(" ") > 0 Then
+                        If LastTime.IndexOf(" ") > 0 Then
                             ' Only the text before the first space is compared, so the time of day
                             ' (and any AM/PM after it) is ignored.
                             MyDate = CDate(LastTime.Substring(0, LastTime.IndexOf(" ")))

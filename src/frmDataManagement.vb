@@ -244,7 +244,6 @@ Public Class frmDataManagement
 
     Private Sub ConvertAll()
         Dim Name As String = ""
-        Dim Temp As String = ""
         Dim LastTime As String = ""
 
         Try
@@ -279,7 +278,6 @@ Public Class frmDataManagement
 
     Private Sub ConvertRange()
         Dim Name As String = ""
-        Dim Temp As String = ""
         Dim LastTime As String = ""
         Dim InRange As Boolean = False
         Dim MyDate As DateTime

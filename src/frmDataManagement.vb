@@ -55,7 +55,7 @@ Public Class frmDataManagement
     End Sub
 
     Private Sub FileConversion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFileConversion.Click
-        Dim DateIndex As Integer = 0
+        Dim SlotIndex As Integer = 0
         Dim Txt As String = ""
         Dim Temp As Integer = 0
 
@@ -113,7 +113,7 @@ Public Class frmDataManagement
             If Channels.Count > 0 And Values.Count > 0 Then
                 ' Slot 0 holds the date, slot 1 the time, and slot 2 onward one value per channel
                 ' in Channels order. With 3 channels the upper bound is 4, giving 5 slots.
-                Dim LastChannelName(Channels.Count + 1) As String
+                Dim OutputRow(Channels.Count + 1) As String
                 For Each Item In Channels
                     Txt += Item + ","
                 Next
@@ -121,20 +121,20 @@ Public Class frmDataManagement
 
 
                 For LoopV = 0 To Values.Count - 1
-                    DateIndex = 0
+                    SlotIndex = 0
                     ' A row is written only when the timestamp changes, so readings of all
                     ' channels sharing one timestamp land on one output row. Values with an empty
                     ' timestamp never trigger a write.
-                    If Values(LoopV)(0) <> LastChannelName(0) + " " + LastChannelName(1) And Values(LoopV)(0) <> "" And LastChannelName(0) <> "" Then
+                    If Values(LoopV)(0) <> OutputRow(0) + " " + OutputRow(1) And Values(LoopV)(0) <> "" And OutputRow(0) <> "" Then
                         Txt = ""
-                        While DateIndex < LastChannelName.Count
-                            Txt = Txt + LastChannelName(DateIndex) + ","
-                            DateIndex = DateIndex + 1
+                        While SlotIndex < OutputRow.Count
+                            Txt = Txt + OutputRow(SlotIndex) + ","
+                            SlotIndex = SlotIndex + 1
                         End While
                         box.AppendText(Txt.Substring(0, Txt.Length - 1) + vbCrLf)
                         ' All slots are cleared, so a channel with no reading at the next
                         ' timestamp writes an empty cell rather than the previous value.
-                        Array.Clear(LastChannelName, 0, Channels.Count + 2)
+                        Array.Clear(OutputRow, 0, Channels.Count + 2)
                     End If
 
                     If Values(LoopV)(0) <> "" Then
@@ -143,28 +143,28 @@ Public Class frmDataManagement
                             ' timestamp with no space makes Substring throw, and that reading is
                             ' skipped.
                             Temp = Values(LoopV)(0).ToString().IndexOf(" ")
-                            LastChannelName(0) = Values(LoopV)(0).ToString().Substring(0, Temp)
-                            LastChannelName(1) = Values(LoopV)(0).ToString().Substring(Temp + 1)
+                            OutputRow(0) = Values(LoopV)(0).ToString().Substring(0, Temp)
+                            OutputRow(1) = Values(LoopV)(0).ToString().Substring(Temp + 1)
                         Catch ex As Exception
                             Continue For
                         End Try
                     End If
 
                     Try
-                        LastChannelName(Channels.IndexOf(Values(LoopV)(1)) + 2) = Values(LoopV)(2)
+                        OutputRow(Channels.IndexOf(Values(LoopV)(1)) + 2) = Values(LoopV)(2)
                     Catch ex As Exception
-                        LastChannelName(Channels.IndexOf(Values(LoopV)(1)) + 2) = "-"
+                        OutputRow(Channels.IndexOf(Values(LoopV)(1)) + 2) = "-"
                     End Try
                 Next
 
                 ' The last group is never followed by a timestamp change, so it is written here
                 ' after the loop.
-                If LastChannelName(0) <> "" Then
+                If OutputRow(0) <> "" Then
                     Txt = ""
-                    DateIndex = 0
-                    While DateIndex < Channels.Count + 2
-                        Txt = Txt + LastChannelName(DateIndex) + ","
-                        DateIndex = DateIndex + 1
+                    SlotIndex = 0
+                    While SlotIndex < Channels.Count + 2
+                        Txt = Txt + OutputRow(SlotIndex) + ","
+                        SlotIndex = SlotIndex + 1
                     End While
                     box.AppendText(Txt.Substring(0, Txt.Length - 1) + vbCrLf)
                 End If

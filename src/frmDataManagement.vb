@@ -57,7 +57,7 @@ Public Class frmDataManagement
     Private Sub FileConversion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFileConversion.Click
         Dim SlotIndex As Integer = 0
         Dim Txt As String = ""
-        Dim Temp As Integer = 0
+        Dim SpaceIndex As Integer = 0
 
         If txtFileFrom.Text = "" Then
             MessageBox.Show("Please select import data file.", "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -142,9 +142,9 @@ Public Class frmDataManagement
                             ' The timestamp splits at its first space into date and time. A
                             ' timestamp with no space makes Substring throw, and that reading is
                             ' skipped.
-                            Temp = Values(LoopV)(0).ToString().IndexOf(" ")
-                            OutputRow(0) = Values(LoopV)(0).ToString().Substring(0, Temp)
-                            OutputRow(1) = Values(LoopV)(0).ToString().Substring(Temp + 1)
+                            SpaceIndex = Values(LoopV)(0).ToString().IndexOf(" ")
+                            OutputRow(0) = Values(LoopV)(0).ToString().Substring(0, SpaceIndex)
+                            OutputRow(1) = Values(LoopV)(0).ToString().Substring(SpaceIndex + 1)
                         Catch ex As Exception
                             Continue For
                         End Try
@@ -200,17 +200,17 @@ Public Class frmDataManagement
     End Sub
 
     Private Sub GetChannelName()
-        Dim Temp As String = ""
-        Dim Strings As String = ""
+        Dim ChannelKey As String = ""
+        Dim LineText As String = ""
         Dim Line() As String
 
         Try
             Elements.Clear()
             FileOpen(FileNum, FromFilePath, OpenMode.Input)
             While Not EOF(FileNum)
-                Strings = LineInput(FileNum)
-                If Strings.Length > 0 Then
-                    Line = Split(Strings, ",")
+                LineText = LineInput(FileNum)
+                If LineText.Length > 0 Then
+                    Line = Split(LineText, ",")
                     If Line.Length > 0 Then
                         ' The header row is recognised by "date" in its first column, compared
                         ' case-insensitively.
@@ -219,17 +219,17 @@ Public Class frmDataManagement
                                 If Line.Length > 4 Then
                                     ' The channel key is name_suffix when column 4 is non-empty,
                                     ' otherwise just the name.
-                                    Temp = IIf(Line(4) <> "", Line(2) + "_" + Line(4), Line(2))
+                                    ChannelKey = IIf(Line(4) <> "", Line(2) + "_" + Line(4), Line(2))
                                 Else
-                                    Temp = Line(2)
+                                    ChannelKey = Line(2)
                                 End If
                                 Elements.Add(Line)
                             Catch ex As Exception
                                 Continue While
                             End Try
 
-                            If Channels.Contains(Temp) = False Then
-                                Channels.Add(Temp)
+                            If Channels.Contains(ChannelKey) = False Then
+                                Channels.Add(ChannelKey)
                             End If
                         End If
                     End If
